@@ -21,8 +21,8 @@ Partial Public Class OEUpdtSRT
         Dim dt As DataTable
         corrdesc.Text = ""
         ' A non-zero length counts as True, so the lookup runs only for a non-blank code. A blank
-        ' code just clears the description. A code with no match in glaccts also leaves the
-        ' description blank, with no message.
+        ' code just clears the description. A code with no match in glaccts leaves the
+        ' description blank and, while editing, asks for a correct code.
         If Len(Trim(corrcode.Text)) Then
             ' Quotes are doubled so the typed code stays inside the SQL string. sBranCode goes in
             ' without quotes, so it must be text the SQL can read as a value on its own.
@@ -31,10 +31,10 @@ Partial Public Class OEUpdtSRT
             If dt.Rows.Count >= 1 Then
                 ' A NULL acctdesc shows as blank instead of failing the assignment.
                 corrdesc.Text = IIf(IsDBNull(dt.Rows(0)("acctdesc")) = True, "", dt.Rows(0)("acctdesc"))
+            ElseIf Len(Trim(corrcode.Text)) <> 0 And AddMode >= 1 Then
+                MsgBox("Invalid Code, Please re-enter correct one!")
+                corrcode.Focus()
             End If
-        ElseIf Len(Trim(corrcode.Text)) <> 0 And AddMode >= 1 Then
-            MsgBox("Invalid Code, Please re-enter correct one!")
-            corrcode.Focus()
         End If
     End Sub
 
@@ -61,10 +61,10 @@ Partial Public Class OEUpdtSRT
             dt = DBFunctions.getdata(DBFunctions.dsnCompType, DBFunctions.dsnCompStr, mQuery)
             If dt.Rows.Count >= 1 Then
                 cartdesc.Text = IIf(IsDBNull(dt.Rows(0)("acctdesc")) = True, "", dt.Rows(0)("acctdesc"))
+            ElseIf Len(Trim(cartcode.Text)) <> 0 And AddMode >= 1 Then
+                MsgBox("Invalid Code, Please re-enter correct one!")
+                cartcode.Focus()
             End If
-        ElseIf Len(Trim(cartcode.Text)) <> 0 And AddMode >= 1 Then
-            MsgBox("Invalid Code, Please re-enter correct one!")
-            cartcode.Focus()
         End If
     End Sub
 
@@ -551,6 +551,24 @@ Partial Public Class OEUpdtSRT
         ' Handling this event stops the grid's default error dialog, and Cancel keeps the bad
         ' value from being committed.
         e.Cancel = True
+    End Sub
+
+    Private Sub RefrTotal()
+        Dim i As Integer
+        Dim mamount, mdiscamnt, mstaxamnt, mnetamnt As Double
+        For i = 0 To DataGridView1.Rows.Count - 1
+            With DataGridView1.Rows(i)
+                mamount = mamount + Val(.Cells("amount").Value)
+                mdiscamnt = mdiscamnt + Val(.Cells("discamnt").Value)
+                mstaxamnt = mstaxamnt + Val(.Cells("staxamnt").Value)
+                mnetamnt = mnetamnt + Val(.Cells("netamnt").Value)
+            End With
+        Next i
+        tamount.Text = Format(mamount, "#,##0.00")
+        tdiscamnt.Text = Format(mdiscamnt, "#,##0.00")
+        tstaxamnt.Text = Format(mstaxamnt, "#,##0.00")
+        tnetamnt.Text = Format(mnetamnt, "#,##0.00")
+        GNetAmnt.Text = Format(mnetamnt + Val(cartamnt.Text), "#,##0.00")
     End Sub
 
 End Class
