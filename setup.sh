@@ -1,13 +1,15 @@
 #!/usr/bin/env bash
-# Installs what a new machine lacks (Mono with Windows Forms, Xvfb, PostgreSQL), starts the
-# project's own PostgreSQL cluster on localhost:5433 and creates the database given (default srt)
-# with the schema and the stand-in data when it is missing. FRESH=1 drops that database first.
+# Installs what a new machine lacks (Mono with Windows Forms, Xvfb and a window manager for the
+# tests, PostgreSQL), starts the project's own PostgreSQL cluster on localhost:5433 and creates
+# the database given (default srt) with the schema and the stand-in data when it is missing.
+# FRESH=1 drops that database first.
 set -eu
 cd "$(dirname "$0")"
 need=""
 command -v mono >/dev/null || need="$need mono-devel"
 [ -e /usr/lib/mono/4.5/System.Windows.Forms.dll ] || need="$need libmono-system-windows-forms4.0-cil"
 command -v xvfb-run >/dev/null || need="$need xvfb"
+command -v openbox >/dev/null || need="$need openbox"
 ls /usr/lib/postgresql/*/bin/initdb >/dev/null 2>&1 || need="$need postgresql"
 if [ -n "$need" ]; then
   apt-get update -qq && DEBIAN_FRONTEND=noninteractive apt-get install -y -qq $need >/dev/null

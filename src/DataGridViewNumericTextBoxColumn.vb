@@ -15,26 +15,24 @@ End Class
 Public Class DataGridViewNumericTextBoxCell
     Inherits DataGridViewTextBoxCell
 
-    Public Overrides ReadOnly Property EditType As System.Type
-        Get
-            Return GetType(DataGridViewNumericTextBoxEditingControl)
-        End Get
-    End Property
+    Public Overrides Sub InitializeEditingControl(ByVal rowIndex As Integer, ByVal initialFormattedValue As Object, ByVal dataGridViewCellStyle As DataGridViewCellStyle)
+        MyBase.InitializeEditingControl(rowIndex, initialFormattedValue, dataGridViewCellStyle)
+        ' The grid shows one editing box for all its text cells: the key rule is attached once
+        ' and looks at the column being edited.
+        RemoveHandler DataGridView.EditingControl.KeyPress, AddressOf EditingControl_KeyPress
+        AddHandler DataGridView.EditingControl.KeyPress, AddressOf EditingControl_KeyPress
+    End Sub
 
-End Class
-
-Public Class DataGridViewNumericTextBoxEditingControl
-    Inherits DataGridViewTextBoxEditingControl
-
-    Protected Overrides Sub OnKeyPress(ByVal e As KeyPressEventArgs)
-        Dim col As DataGridViewNumericTextBoxColumn
-        col = EditingControlDataGridView.Columns(EditingControlDataGridView.CurrentCell.ColumnIndex)
+    Private Shared Sub EditingControl_KeyPress(ByVal sender As Object, ByVal e As KeyPressEventArgs)
+        Dim box As DataGridViewTextBoxEditingControl = sender
+        Dim grid As DataGridView = box.EditingControlDataGridView
+        Dim col As DataGridViewNumericTextBoxColumn = TryCast(grid.Columns(grid.CurrentCell.ColumnIndex), DataGridViewNumericTextBoxColumn)
+        If col Is Nothing Then Return
         Dim accept As Boolean = Char.IsControl(e.KeyChar) Or Char.IsDigit(e.KeyChar)
         If e.KeyChar = "." And col.AllowDecimal Then
-            accept = Not Text.Remove(SelectionStart, SelectionLength).Contains(".")
+            accept = Not box.Text.Remove(box.SelectionStart, box.SelectionLength).Contains(".")
         End If
         e.Handled = Not accept
-        MyBase.OnKeyPress(e)
     End Sub
 
 End Class
