@@ -9,6 +9,8 @@ Public Module HelpFunctions
         Select Case helpList
             Case "vochno"
                 dt = getdata(dsnCompType, dsnCompStr, "select vochno,vochdate,corrcode from glmast where brancode=@p0 and vochtype=@p1 order by vochno", CInt(sBranCode), para)
+            Case "itemcode"
+                dt = getdata(dsnCompType, dsnCompStr, "select itemcode,itemdesc,packsize from icitems where upper(itemcode) like @p0 or upper(itemdesc) like @p0 order by itemcode", "%" & UCase(Trim(para)) & "%")
             Case Else
                 dt = getdata(dsnCompType, dsnCompStr, "select acctcode,acctdesc from glaccts where brancode=@p0 and (upper(acctcode) like @p1 or upper(acctdesc) like @p1) order by acctcode", CInt(sBranCode), "%" & UCase(Trim(para)) & "%")
         End Select

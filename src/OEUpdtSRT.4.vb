@@ -547,6 +547,26 @@ Partial Public Class OEUpdtSRT
         Next ctr
     End Sub
 
+    Private Sub DataGridView1_KeyDown(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs) Handles DataGridView1.KeyDown
+        Dim mitemcode As String
+        Dim dt As DataTable
+        If AddMode >= 1 And DataGridView1.CurrentCell IsNot Nothing Then
+            If e.KeyCode = Windows.Forms.Keys.F2 And DataGridView1.CurrentCell.OwningColumn.Name = "itemcode" Then
+                mitemcode = HelpShow("itemcode", Me.Name, Trim(DataGridView1.CurrentCell.Value), "itemcode", "")
+                If Len(Trim(mitemcode)) <> 0 Then
+                    dt = getdata(dsnCompType, dsnCompStr, "select itemdesc,packsize from icitems where itemcode=@p0", mitemcode)
+                    With DataGridView1.CurrentRow
+                        .Cells("itemcode").Value = mitemcode
+                        If dt.Rows.Count >= 1 Then
+                            .Cells("itemdesc").Value = dt.Rows(0)("itemdesc")
+                            .Cells("packsize").Value = dt.Rows(0)("packsize")
+                        End If
+                    End With
+                End If
+            End If
+        End If
+    End Sub
+
     Private Sub DataGridView1_DataError(ByVal sender As Object, ByVal e As System.Windows.Forms.DataGridViewDataErrorEventArgs) Handles DataGridView1.DataError
         ' Handling this event stops the grid's default error dialog, and Cancel keeps the bad
         ' value from being committed.

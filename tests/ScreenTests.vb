@@ -164,6 +164,25 @@ Public Class ScreenTests
         Assert.AreEqual({"OEUpdtSRT : custcode (1)", "OEUpdtSRT : custcode (5)", "OEUpdtSRT : acctcode (1)"}, Shown)
     End Sub
 
+    <Test> Public Sub F2OnItemCodeCellPicksTheItem()
+        Open()
+        Click("cmdNew")
+        Box("corrcode").Text = "C001"
+        AddLine("sham", Nothing)
+        Lines().CurrentCell = Lines().Rows(0).Cells("qty")
+        Raise(Lines(), "OnKeyDown", New KeyEventArgs(Keys.F2))
+        Lines().CurrentCell = Lines().Rows(0).Cells("itemcode")
+        Answers.Enqueue("IT02")
+        Raise(Lines(), "OnKeyDown", New KeyEventArgs(Keys.F2))
+        With Lines().Rows(0)
+            Assert.AreEqual({"IT02", "Shampoo Bottle", 24D}, { .Cells("itemcode").Value, .Cells("itemdesc").Value, .Cells("packsize").Value})
+            .Cells("qty").Value = 2
+        End With
+        Assert.AreEqual({"OEUpdtSRT : itemcode (1)"}, Shown)
+        Click("cmdSav")
+        Assert.AreEqual("IT02", Rows("select itemcode from ictran").Rows(0)(0))
+    End Sub
+
     <Test> Public Sub ListViewFiltersAndDoubleClickOpens()
         Open()
         Dim first As String = NewVoucher("C001", "IT01", 1)
