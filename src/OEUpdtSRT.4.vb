@@ -567,6 +567,37 @@ Partial Public Class OEUpdtSRT
         End If
     End Sub
 
+    Private Function LoadReport() As ReportDocument
+        Dim rpt As New ReportDocument
+        mQuery = "select a.vochno,a.vochdate,a.corrcode,c.acctdesc,a.refno,a.remarks,p.projdesc,"
+        mQuery &= "b.tranno,b.locacode,b.itemcode,d.itemdesc,d.packsize,b.qty "
+        mQuery &= "from glmast a "
+        mQuery &= "join ictran b on b.brancode=a.brancode and b.vochtype=a.vochtype and b.vochno=a.vochno and (b.iscancel is null or b.iscancel<=0) "
+        mQuery &= "left join glaccts c on c.brancode=a.brancode and c.acctcode=a.corrcode "
+        mQuery &= "left join icitems d on d.itemcode=b.itemcode "
+        mQuery &= "left join glprojects p on p.projcode=a.projcode "
+        mQuery &= "where a.brancode=@p0 and a.vochtype=@p1 and a.vochno=@p2 order by b.tranno"
+        rpt.Load(IO.Path.Combine(Application.StartupPath, "OEUpdtSRT.rpt"))
+        rpt.SetDataSource(getdata(dsnCompType, dsnCompStr, mQuery, CInt(sBranCode), vochtype.Text, vochno.Text))
+        Return rpt
+    End Function
+
+    Private Sub cmdPrvw_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cmdPrvw.Click
+        Dim viewer As New CrystalDecisions.Windows.Forms.CrystalReportViewer
+        Using frm As New Form
+            frm.Text = sMenudesc
+            frm.WindowState = FormWindowState.Maximized
+            viewer.Dock = DockStyle.Fill
+            viewer.ReportSource = LoadReport()
+            frm.Controls.Add(viewer)
+            frm.ShowDialog()
+        End Using
+    End Sub
+
+    Private Sub cmdPrnt_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cmdPrnt.Click
+        LoadReport().PrintToPrinter(1, False, 0, 0)
+    End Sub
+
     Private Sub DataGridView1_DataError(ByVal sender As Object, ByVal e As System.Windows.Forms.DataGridViewDataErrorEventArgs) Handles DataGridView1.DataError
         ' Handling this event stops the grid's default error dialog, and Cancel keeps the bad
         ' value from being committed.

@@ -40,12 +40,20 @@ Public MustInherit Class ScreenFixture
             If row Is Nothing Then dlg.Close() : Return
             list.CurrentCell = row.Cells(0)
             Raise(list, "OnDoubleClick", EventArgs.Empty)
+        ElseIf dlg.GetType().GetField("msgbox_text", BindingFlags.NonPublic Or BindingFlags.Instance) Is Nothing Then
+            Dim rows = AllControls(dlg).OfType(Of DataGridView).First().Rows.Cast(Of DataGridViewRow)
+            Shown.Add(dlg.Text & ": " & String.Join(",", rows.Select(Function(r) r.Cells("itemcode").Value)))
+            dlg.Close()
         Else
             Shown.Add(dlg.GetType().GetField("msgbox_text", BindingFlags.NonPublic Or BindingFlags.Instance).GetValue(dlg))
             Dim button = dlg.Controls.OfType(Of Button).FirstOrDefault(Function(b) b.Text = reply)
             If button Is Nothing Then dlg.Close() Else button.PerformClick()
         End If
     End Sub
+
+    Private Shared Function AllControls(ByVal parent As Control) As IEnumerable(Of Control)
+        Return parent.Controls.Cast(Of Control).SelectMany(Function(c) AllControls(c).Concat({c}))
+    End Function
 
     Protected Shared Sub Raise(ByVal target As Object, ByVal handler As String, ByVal e As EventArgs)
         target.GetType().GetMethod(handler, BindingFlags.NonPublic Or BindingFlags.Instance, Nothing, {e.GetType()}, Nothing).Invoke(target, {e})

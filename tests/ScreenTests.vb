@@ -248,6 +248,32 @@ Public Class ScreenTests
         Assert.AreEqual("100.00 10.00 5.00 95.00 115.00", totals())
     End Sub
 
+    <Test> Public Sub PreviewShowsTheVoucherLines()
+        Open()
+        NewVoucher("C001", "IT02", 1, "IT01", 2)
+        Click("cmdPrvw")
+        Assert.AreEqual({"Stock Return: IT02,IT01"}, Shown)
+    End Sub
+
+    <Test> Public Sub PrintWritesTheVoucherAndItsLines()
+        Open()
+        Dim no As String = NewVoucher("C002", "IT01", 1, "IT02", 2)
+        Dim printed As New IO.StringWriter
+        Dim stdout As IO.TextWriter = Console.Out
+        Console.SetOut(printed)
+        Try
+            Click("cmdPrnt")
+        Finally
+            Console.SetOut(stdout)
+        End Try
+        Dim lines As String() = printed.ToString.Split({vbLf}, StringSplitOptions.RemoveEmptyEntries)
+        Assert.AreEqual("OEUpdtSRT.rpt", lines(0).Trim)
+        Assert.AreEqual(3, lines.Length)
+        StringAssert.StartsWith(no, lines(1))
+        StringAssert.Contains("IT01", lines(1))
+        StringAssert.Contains("IT02", lines(2))
+    End Sub
+
     <Test> Public Sub QuantityCellTakesDigitsAndOnePoint()
         Open()
         Click("cmdNew")
