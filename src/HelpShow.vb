@@ -42,9 +42,13 @@ Public Class HelpForm
             .RowHeadersVisible = False
             .SelectionMode = DataGridViewSelectionMode.FullRowSelect
             .MultiSelect = False
-            .AutoSizeColumnsMode = DataGridViewAutoSizeColumnsMode.AllCells
         End With
         Controls.Add(Grid)
+    End Sub
+
+    Protected Overrides Sub OnShown(ByVal e As EventArgs)
+        MyBase.OnShown(e)
+        Grid.AutoResizeColumns()
     End Sub
 
     Private Sub Grid_DoubleClick(ByVal sender As Object, ByVal e As EventArgs) Handles Grid.DoubleClick

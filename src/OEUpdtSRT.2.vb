@@ -142,6 +142,10 @@ Partial Public Class OEUpdtSRT
             cartamnt.Text = 0
             remarks.Text = ""
             refno.Text = ""
+            ' Clearing only the text keeps the bound list's selection; the first -1 moves it to
+            ' the first row, the second clears it.
+            projdesc.SelectedIndex = -1
+            projdesc.SelectedIndex = -1
             projdesc.Text = ""
 
             If CurRec <= 0 Then

@@ -54,6 +54,8 @@ Public Class ScreenTests
         Assert.AreEqual({1, "C001", "C", 0}, g.Rows(0).ItemArray)
         Assert.AreEqual({2, "S001", "D", 2}, g.Rows(1).ItemArray)
         Assert.IsTrue(Button("cmdEdt").Enabled)
+        Click("cmdNew")
+        Assert.IsNull(CType(Box("projdesc"), ComboBox).SelectedValue)
     End Sub
 
     <Test> Public Sub SaveRefusesNoLinesAndBlankParty()
