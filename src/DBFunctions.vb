@@ -54,9 +54,9 @@ Public Module DBFunctions
     End Function
 
     ''' <summary>Runs a statement; returns "" or the error's message.</summary>
-    Public Function exec_sql(ByVal compType As String, ByVal compStr As String, ByVal sql As String, ByVal ParamArray args() As Object) As String
+    Public Function exec_sql(ByVal compType As String, ByVal compStr As String, ByVal sql As String) As String
         Try
-            Using cmd As DbCommand = NewCommand(compType, compStr, sql, args)
+            Using cmd As DbCommand = NewCommand(compType, compStr, sql, {})
                 Using cn As DbConnection = cmd.Connection
                     cn.Open()
                     cmd.ExecuteNonQuery()

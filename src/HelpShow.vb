@@ -15,7 +15,6 @@ Public Module HelpFunctions
                 dt = getdata(dsnCompType, dsnCompStr, "select acctcode,acctdesc from glaccts where brancode=@p0 and (upper(acctcode) like @p1 or upper(acctdesc) like @p1) order by acctcode", CInt(sBranCode), "%" & UCase(Trim(para)) & "%")
         End Select
         Using frm As New HelpForm
-            frm.Name = "HelpShow"
             frm.Text = formName & " : " & helpList
             frm.Grid.DataSource = dt
             frm.ShowDialog()

@@ -3,7 +3,8 @@ Imports System.Reflection
 ''' <summary>
 ''' Opens the screen as the menu does (session globals, then the form) on the test database, and
 ''' answers its dialogs from a timer: each dialog takes the next queued answer, a button's text
-''' for a message box, the first cell of the row to pick for a lookup list ("" closes it).
+''' for a message box, the first cell of the row to pick for a lookup list ("" closes it). Any
+''' other window (the preview) is closed; what each showed is kept in Shown.
 ''' </summary>
 <Apartment(Threading.ApartmentState.STA)>
 Public MustInherit Class ScreenFixture
