@@ -283,7 +283,6 @@ Public Class ScreenTests
         Lines().CurrentCell = Lines().Rows(0).Cells("qty")
         Lines().BeginEdit(True)
         Dim editor As Control = Lines().EditingControl
-        Dim typed As New List(Of Boolean)
         For Each key As Char In "1a.5."
             Dim e As New KeyPressEventArgs(key)
             Raise(editor, "OnKeyPress", e)
