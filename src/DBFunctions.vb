@@ -3,12 +3,16 @@ Imports System.Data.Common
 ''' <summary>
 ''' Database calls of the screens. dsnCompType picks the client: "MSSQL" System.Data.SqlClient,
 ''' "PGSQL" Npgsql. The SQL text is passed through as it is; values given after it are bound
-''' as @p0, @p1 ...
+''' as @p0, @p1 ... Between BeginTrans and EndTrans every call runs on one connection, in one
+''' transaction.
 ''' </summary>
 Public Module DBFunctions
 
     Public dsnCompType As String
     Public dsnCompStr As String
+
+    Private trnConn As DbConnection
+    Private trn As DbTransaction
 
     Private Function NewCommand(ByVal compType As String, ByVal compStr As String, ByVal sql As String, ByVal args() As Object) As DbCommand
         Dim factory As DbProviderFactory
@@ -22,8 +26,13 @@ Public Module DBFunctions
             factory = Npgsql.NpgsqlFactory.Instance
         End If
         cmd = factory.CreateCommand()
-        cmd.Connection = factory.CreateConnection()
-        cmd.Connection.ConnectionString = compStr
+        If trn Is Nothing Then
+            cmd.Connection = factory.CreateConnection()
+            cmd.Connection.ConnectionString = compStr
+        Else
+            cmd.Connection = trnConn
+            cmd.Transaction = trn
+        End If
         cmd.CommandText = sql
         For i = 0 To args.Length - 1
             prm = cmd.CreateParameter()
@@ -34,11 +43,34 @@ Public Module DBFunctions
         Return cmd
     End Function
 
+    ''' <summary>Opens the command's own connection for the caller to close; Nothing in a
+    ''' transaction, whose connection EndTrans closes.</summary>
+    Private Function OwnConnection(ByVal cmd As DbCommand) As DbConnection
+        If cmd.Transaction IsNot Nothing Then Return Nothing
+        cmd.Connection.Open()
+        Return cmd.Connection
+    End Function
+
+    Public Sub BeginTrans(ByVal compType As String, ByVal compStr As String)
+        trnConn = NewCommand(compType, compStr, "", {}).Connection
+        trnConn.Open()
+        trn = trnConn.BeginTransaction()
+    End Sub
+
+    ''' <summary>Commits the transaction, or rolls it back, and closes its connection.</summary>
+    Public Sub EndTrans(ByVal commit As Boolean)
+        Try
+            If commit Then trn.Commit() Else trn.Rollback()
+        Finally
+            trnConn.Dispose()
+            trn = Nothing
+        End Try
+    End Sub
+
     Public Function getdata(ByVal compType As String, ByVal compStr As String, ByVal sql As String, ByVal ParamArray args() As Object) As DataTable
         Dim dt As New DataTable
         Using cmd As DbCommand = NewCommand(compType, compStr, sql, args)
-            Using cn As DbConnection = cmd.Connection
-                cn.Open()
+            Using cn As DbConnection = OwnConnection(cmd)
                 Using rd As DbDataReader = cmd.ExecuteReader()
                     dt.Load(rd)
                 End Using
@@ -54,11 +86,10 @@ Public Module DBFunctions
     End Function
 
     ''' <summary>Runs a statement; returns "" or the error's message.</summary>
-    Public Function exec_sql(ByVal compType As String, ByVal compStr As String, ByVal sql As String) As String
+    Public Function exec_sql(ByVal compType As String, ByVal compStr As String, ByVal sql As String, ByVal ParamArray args() As Object) As String
         Try
-            Using cmd As DbCommand = NewCommand(compType, compStr, sql, {})
-                Using cn As DbConnection = cmd.Connection
-                    cn.Open()
+            Using cmd As DbCommand = NewCommand(compType, compStr, sql, args)
+                Using cn As DbConnection = OwnConnection(cmd)
                     cmd.ExecuteNonQuery()
                 End Using
             End Using

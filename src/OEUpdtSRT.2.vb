@@ -110,8 +110,8 @@ Partial Public Class OEUpdtSRT
         If AddMode = VariantType.Empty Then
             CurRec = VariantType.Empty
             AddMode = VariantType.Empty
-            mQuery = "Select vochtype,vochno,vochdate From glmast where brancode=" & sBranCode & " and vochtype='" & vochtype.Text & "' and vochno='" & vochno.Text & "' "
-            Dtb = getdata(dsnCompType, dsnCompStr, mQuery)
+            mQuery = "Select vochtype,vochno,vochdate From glmast where brancode=@p0 and vochtype=@p1 and vochno=@p2 "
+            Dtb = getdata(dsnCompType, dsnCompStr, mQuery, CInt(sBranCode), vochtype.Text, vochno.Text)
             If Dtb.Rows.Count >= 1 Then
                 CurRec = VariantType.Null
             End If
@@ -154,10 +154,10 @@ Partial Public Class OEUpdtSRT
                     vochdate.Value = mCurrDate
                 End If
             Else
-                mQuery = "Select * from glmast where brancode=" & sBranCode & " and vochtype='" & vochtype.Text & "' and vochno='" & vochno.Text & "' "
-                Dtb2 = getdata(dsnCompType, dsnCompStr, mQuery)
+                mQuery = "Select * from glmast where brancode=@p0 and vochtype=@p1 and vochno=@p2 "
+                Dtb2 = getdata(dsnCompType, dsnCompStr, mQuery, CInt(sBranCode), vochtype.Text, vochno.Text)
                 If Dtb2.Rows.Count >= 1 Then
-                    isCancel.Visible = IIf(IsDBNull(Dtb2.Rows(0)("iscancel")), False, IIf(Dtb2.Rows(0)("iscancel") <= 0, False, True))
+                    isCancel.Visible = If(IsDBNull(Dtb2.Rows(0)("iscancel")), False, IIf(Dtb2.Rows(0)("iscancel") <= 0, False, True))
                     vochno.Text = IIf(IsDBNull(Dtb2.Rows(0)("vochno")), "", Dtb2.Rows(0)("vochno"))
                     vochdate.Value = Format(Dtb2.Rows(0)("vochdate"), sDtFormatMMM).ToString
                     corrcode.Text = IIf(IsDBNull(Dtb2.Rows(0)("corrcode")), "", Dtb2.Rows(0)("corrcode"))
@@ -290,25 +290,27 @@ Partial Public Class OEUpdtSRT
             If X = vbYes Then
                 misErrors = VariantType.Empty
                 mErrMessage = ""
+                BeginTrans(dsnCompType, dsnCompStr)
                 mQuery = "Update ictran set "
                 mQuery = mQuery & "iscancel=1 "
-                mQuery = mQuery & "Where brancode=" & sBranCode & " and vochtype='" & vochtype.Text & "' and vochno='" & vochno.Text & "' "
-                mErrMessage = exec_sql(dsnCompType, dsnCompStr, mQuery)
+                mQuery = mQuery & "Where brancode=@p0 and vochtype=@p1 and vochno=@p2 "
+                mErrMessage = exec_sql(dsnCompType, dsnCompStr, mQuery, CInt(sBranCode), vochtype.Text, vochno.Text)
 
                 If Len(Trim(mErrMessage)) <= 0 Then
                     mQuery = "Update gltran set "
                     mQuery = mQuery & "iscancel=1 "
-                    mQuery = mQuery & "Where brancode=" & sBranCode & " and vochtype='" & vochtype.Text & "' and vochno='" & vochno.Text & "' "
-                    mErrMessage = exec_sql(dsnCompType, dsnCompStr, mQuery)
+                    mQuery = mQuery & "Where brancode=@p0 and vochtype=@p1 and vochno=@p2 "
+                    mErrMessage = exec_sql(dsnCompType, dsnCompStr, mQuery, CInt(sBranCode), vochtype.Text, vochno.Text)
                 End If
                 If Len(Trim(mErrMessage)) <= 0 Then
                     mQuery = "Update glmast set "
                     mQuery = mQuery & "iscancel=1,"
                     mQuery = mQuery & "cancuser='" & sUserId & "',"
                     mQuery = mQuery & "cancdate='" & Format(Now, sDtFmtSaveTm) & "' "
-                    mQuery = mQuery & "Where brancode=" & sBranCode & " and vochtype='" & vochtype.Text & "' and vochno='" & vochno.Text & "' "
-                    mErrMessage = exec_sql(dsnCompType, dsnCompStr, mQuery)
+                    mQuery = mQuery & "Where brancode=@p0 and vochtype=@p1 and vochno=@p2 "
+                    mErrMessage = exec_sql(dsnCompType, dsnCompStr, mQuery, CInt(sBranCode), vochtype.Text, vochno.Text)
                 End If
+                EndTrans(Len(Trim(mErrMessage)) <= 0)
                 If Len(Trim(mErrMessage)) > 0 Then
                     misErrors = misErrors + 1
                     txtMessage.Text = mErrMessage

@@ -38,6 +38,8 @@ Partial Public Class OEUpdtSRT
         mpref = ""
         msuff = 0
         mtmpvochno = ""
+        '** One transaction: a failed save writes nothing
+        BeginTrans(dsnCompType, dsnCompStr)
         '** Generate No if DOC is New
         If Len(Trim(vochno.Text)) <= 0 Or vochno.Text = "**NEW**" Then
             mpref = Format(vochdate.Value, "yyMM")
@@ -63,6 +65,8 @@ Partial Public Class OEUpdtSRT
             If Len(Trim(mErrMessage)) <= 0 Then
                 CurRec = VariantType.Null
             Else
+                EndTrans(False)
+                If Len(mtmpvochno) > 0 Then vochno.Text = "**NEW**"
                 MsgBox(mErrMessage, MsgBoxStyle.OkOnly)
                 Exit Sub
             End If
@@ -199,6 +203,8 @@ Partial Public Class OEUpdtSRT
             mQuery &= "0)"
             mErrMessage = exec_sql(dsnCompType, dsnCompStr, mQuery)
             If Len(Trim(mErrMessage)) > 0 Then
+                EndTrans(False)
+                If Len(mtmpvochno) > 0 Then vochno.Text = "**NEW**"
                 MsgBox(mErrMessage & " " & mQuery)
                 Exit Sub
             End If
@@ -209,7 +215,7 @@ Partial Public Class OEUpdtSRT
             mtranno = mtranno + 1
             mQuery = "Insert Into gltran(brancode,vochtype,vochno,vochdate,tranno,"
             mQuery &= "acctcode,refno,remarks,amount,drcrtype,drcrsign,dramount,cramount,projcode,iscancel) "
-            mQuery &= "select b.brancode,b.vochtype,b.vochno,b.vochdate,2,"
+            mQuery &= "select b.brancode,b.vochtype,b.vochno,b.vochdate,1+row_number() over (order by d.purccode),"
             mQuery &= "d.purccode,b.vochtype+b.vochno,'" & SqlText(marginsrt) & "',"
             mQuery &= "0,'D',1,0,0," & Val(projdesc.SelectedValue) & ",0 "
             mQuery &= "From ictran b "
@@ -218,10 +224,12 @@ Partial Public Class OEUpdtSRT
             mQuery &= "left join icitemctrl d on (d.iscancel is null or d.iscancel<=0) "
             mQuery &= "and d.ctrlcode=c.ctrlcode "
             mQuery &= "where (b.iscancel is null or b.iscancel<=0) "
-            mQuery &= "and b.vochtype='" & SqlText(vochtype.Text) & "' and b.vochno='" & SqlText(vochno.Text) & "' "
+            mQuery &= "and b.brancode=@p0 and b.vochtype='" & SqlText(vochtype.Text) & "' and b.vochno='" & SqlText(vochno.Text) & "' "
             mQuery &= "group by b.brancode,b.vochtype,b.vochno,b.vochdate,d.purccode "
-            mErrMessage = exec_sql(dsnCompType, dsnCompStr, mQuery)
+            mErrMessage = exec_sql(dsnCompType, dsnCompStr, mQuery, CInt(sBranCode))
             If Len(Trim(mErrMessage)) > 0 Then
+                EndTrans(False)
+                If Len(mtmpvochno) > 0 Then vochno.Text = "**NEW**"
                 MsgBox(mErrMessage & " " & mQuery)
                 Exit Sub
             End If
@@ -229,15 +237,18 @@ Partial Public Class OEUpdtSRT
 
         If Len(Trim(mErrMessage)) <= 0 Then
             mQuery = "Delete From gltran Where iscancel=1 and brancode=" & sBranCode & " and vochtype='" & SqlText(vochtype.Text) & "' and vochno='" & SqlText(vochno.Text) & "' "
-            txtMessage.Text = exec_sql(dsnCompType, dsnCompStr, mQuery)
+            mErrMessage = exec_sql(dsnCompType, dsnCompStr, mQuery)
         End If
 
         '** Save Flag Position will determine moving furthur after Saving the Transaction
         If Len(Trim(mErrMessage)) > 0 Then
+            EndTrans(False)
+            If Len(mtmpvochno) > 0 Then vochno.Text = "**NEW**"
             misErrors = misErrors + 1
             txtMessage.Text = mErrMessage
             MsgBox("Saving Failed ...... " & Trim(mErrMessage))
         Else
+            EndTrans(True)
             mCurrDate = vochdate.Value
             AddMode = VariantType.Empty
             CurRec = VariantType.Null

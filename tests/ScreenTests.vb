@@ -22,11 +22,18 @@ Public Class ScreenTests
         Dim first As String = NewVoucher("C001", "IT01", 1)
         NewVoucher("C002", "IT02", 2)
         f.Dispose()
+        exec_sql(dsnCompType, dsnCompStr, "update glmast set iscancel=null where vochno=@p0", first)
         sLinkDoc = first
         Open()
         Assert.AreEqual(first, Box("vochno").Text)
         Assert.AreEqual("Alpha Traders", Box("corrdesc").Text)
         Assert.AreEqual("IT01", Lines().Rows(0).Cells("itemcode").Value)
+        Assert.IsTrue(Button("cmdEdt").Enabled)
+        f.Dispose()
+        sLinkDoc = first & "'"
+        Open()
+        Assert.AreEqual("", Box("corrcode").Text)
+        Assert.IsFalse(Button("cmdEdt").Enabled)
     End Sub
 
     <Test> Public Sub NewAndSaveWritesVoucherLinesAndLedger()
@@ -50,15 +57,16 @@ Public Class ScreenTests
         Assert.AreEqual(2, t.Rows.Count)
         Assert.AreEqual({2, 1, "IT02", 3D}, t.Rows(1).ItemArray)
         Dim g As DataTable = Rows("select tranno,acctcode,drcrtype,projcode from gltran order by tranno")
-        Assert.AreEqual(2, g.Rows.Count)
+        Assert.AreEqual(3, g.Rows.Count)
         Assert.AreEqual({1, "C001", "C", 0}, g.Rows(0).ItemArray)
         Assert.AreEqual({2, "S001", "D", 2}, g.Rows(1).ItemArray)
+        Assert.AreEqual({3, "S002", "D", 2}, g.Rows(2).ItemArray)
         Assert.IsTrue(Button("cmdEdt").Enabled)
         Click("cmdNew")
         Assert.IsNull(CType(Box("projdesc"), ComboBox).SelectedValue)
     End Sub
 
-    <Test> Public Sub SaveRefusesNoLinesAndBlankParty()
+    <Test> Public Sub SaveRefusesNoLinesAndBlankPartyAndAFailedSaveWritesNothing()
         Open()
         Click("cmdNew")
         Box("corrcode").Text = "C001"
@@ -67,13 +75,21 @@ Public Class ScreenTests
         AddLine("IT01", 1)
         Click("cmdSav")
         Assert.AreEqual({"No Child Transactions exist, save will not process further", "Invalid Party Code, Document cannot be Saved!"}, Shown)
+        Box("corrcode").Text = "C001"
+        Lines().Rows(0).Cells("itemcode").Value = "IT01-AND-A-LONGER-TAIL"
+        Click("cmdSav")
+        StringAssert.StartsWith("Saving Failed", Shown(2))
         Assert.AreEqual(0, Rows("select * from glmast").Rows.Count)
         Assert.AreEqual("**NEW**", Box("vochno").Text)
+        Lines().Rows(0).Cells("itemcode").Value = "IT01"
+        Click("cmdSav")
+        Assert.AreEqual({Number(1), 1D}, Rows("select vochno,vochsuff from glmast").Rows(0).ItemArray)
     End Sub
 
     <Test> Public Sub EditAndSaveRewritesLines()
         Open()
         Dim no As String = NewVoucher("C001", "IT01", 5, "IT02", 3)
+        exec_sql(dsnCompType, dsnCompStr, "insert into ictran(brancode,vochtype,vochno,tranno,itemcode,qty) values (2,'SRT',@p0,1,'IT01',9)", no)
         Click("cmdEdt")
         Box("corrcode").Text = "C003"
         Lines().Rows(0).Cells("qty").Value = 7
@@ -83,7 +99,7 @@ Public Class ScreenTests
         Assert.AreEqual(no, Box("vochno").Text)
         Assert.AreEqual(1, Rows("select * from glmast").Rows.Count)
         Assert.AreEqual("C003", Rows("select corrcode from glmast").Rows(0)(0))
-        Dim t As DataTable = Rows("select itemcode,qty from ictran")
+        Dim t As DataTable = Rows("select itemcode,qty from ictran where brancode=1")
         Assert.AreEqual(1, t.Rows.Count)
         Assert.AreEqual({"IT01", 7D}, t.Rows(0).ItemArray)
         Assert.AreEqual(2, Rows("select * from gltran").Rows.Count)
@@ -163,7 +179,7 @@ Public Class ScreenTests
         Answers.Enqueue("E001")
         Raise(Box("cartcode"), "OnKeyDown", New KeyEventArgs(Keys.F2))
         Assert.AreEqual("E001", Box("cartcode").Text)
-        Assert.AreEqual({"OEUpdtSRT : custcode (1)", "OEUpdtSRT : custcode (5)", "OEUpdtSRT : acctcode (1)"}, Shown)
+        Assert.AreEqual({"OEUpdtSRT : custcode (1)", "OEUpdtSRT : custcode (6)", "OEUpdtSRT : acctcode (1)"}, Shown)
     End Sub
 
     <Test> Public Sub F2OnItemCodeCellPicksTheItem()
