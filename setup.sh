@@ -23,8 +23,11 @@ if [ ! -s "$data/PG_VERSION" ]; then
   if [ -n "$as" ]; then chown postgres "$data"; fi
   $as "$bin/initdb" -D "$data" -A trust -U postgres >/dev/null
 fi
-$as "$bin/pg_ctl" -D "$data" status >/dev/null ||
+# Nothing answering on the port means a lock file left by a server that was never shut down is stale.
+if ! "$bin/pg_isready" -q -h localhost -p 5433; then
+  rm -f "$data/postmaster.pid"
   $as "$bin/pg_ctl" -D "$data" -o "-p 5433 -k /tmp -c listen_addresses=localhost" -l "$data/log" -w start >/dev/null
+fi
 db=${1:-srt}
 psql="psql -h localhost -p 5433 -U postgres -v ON_ERROR_STOP=1 -q"
 [ "${FRESH:-0}" = 1 ] && $psql -d postgres -c "drop database if exists $db"
