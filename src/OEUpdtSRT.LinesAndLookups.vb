@@ -184,7 +184,7 @@ Partial Public Class OEUpdtSRT
     End Sub
 
 
-    Private Sub OEUpdtSLS_Resize(ByVal sender As Object, ByVal e As System.EventArgs) Handles Me.Resize
+    Private Sub OEUpdtSRT_Resize(ByVal sender As Object, ByVal e As System.EventArgs) Handles Me.Resize
         On Error Resume Next
 
 

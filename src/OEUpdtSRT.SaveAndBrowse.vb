@@ -34,7 +34,7 @@ Partial Public Class OEUpdtSRT
         misErrors = VariantType.Empty
         Dim mpref As String
         Dim msuff As Double
-        Dim marginsrt As String
+        Dim mnarration As String
         mpref = ""
         msuff = 0
         mtmpvochno = ""
@@ -186,8 +186,8 @@ Partial Public Class OEUpdtSRT
 
 
         '** GL Transactions Voucher Narration
-        marginsrt = "Stock Return from " & Replace(Trim(corrdesc.Text), "'", "") & " "
-        marginsrt &= "P/O Number # " & Replace(Trim(refno.Text), "'", "") & " "
+        mnarration = "Stock Return from " & Replace(Trim(corrdesc.Text), "'", "") & " "
+        mnarration &= "P/O Number # " & Replace(Trim(refno.Text), "'", "") & " "
         mtranno = 0
         If Len(Trim(mErrMessage)) <= 0 Then
             mtranno = mtranno + 1
@@ -197,7 +197,7 @@ Partial Public Class OEUpdtSRT
             mQuery &= "'" & Format(vochdate.Value, sDtFmtSave).ToString & "',"
             mQuery &= mtranno & ","
             mQuery &= "'" & SqlText(Trim(corrcode.Text)) & "',"
-            mQuery &= "'" & SqlText(vochtype.Text & "" & vochno.Text) & "','" & SqlText(marginsrt) & "',"
+            mQuery &= "'" & SqlText(vochtype.Text & vochno.Text) & "','" & SqlText(mnarration) & "',"
             mQuery &= 0 & ","
             mQuery &= "'C',-1,0,0,0,"
             mQuery &= "0)"
@@ -216,7 +216,7 @@ Partial Public Class OEUpdtSRT
             mQuery = "Insert Into gltran(brancode,vochtype,vochno,vochdate,tranno,"
             mQuery &= "acctcode,refno,remarks,amount,drcrtype,drcrsign,dramount,cramount,projcode,iscancel) "
             mQuery &= "select b.brancode,b.vochtype,b.vochno,b.vochdate,1+row_number() over (order by d.purccode),"
-            mQuery &= "d.purccode,b.vochtype+b.vochno,'" & SqlText(marginsrt) & "',"
+            mQuery &= "d.purccode,b.vochtype+b.vochno,'" & SqlText(mnarration) & "',"
             mQuery &= "0,'D',1,0,0," & Val(projdesc.SelectedValue) & ",0 "
             mQuery &= "From ictran b "
             mQuery &= "left join icitems c on (c.iscancel is null or c.iscancel<=0) "
@@ -264,12 +264,12 @@ Partial Public Class OEUpdtSRT
     End Sub
 
     Private Sub cmdFind_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cmdFind.Click
-        Dim msql1 As String
+        Dim mvochno As String
         TabControl1.SelectedTab = TabPage1
-        msql1 = ""
-        msql1 = HelpShow("vochno", Me.Name, vochtype.Text, "vochno", "")
-        If Len(Trim(msql1)) <> 0 Then
-            vochno.Text = msql1
+        mvochno = ""
+        mvochno = HelpShow("vochno", Me.Name, vochtype.Text, "vochno", "")
+        If Len(Trim(mvochno)) <> 0 Then
+            vochno.Text = mvochno
             AddMode = 0
             Call InitReco()
         End If

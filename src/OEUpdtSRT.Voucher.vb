@@ -11,14 +11,14 @@ Partial Public Class OEUpdtSRT
     Protected Overrides Function ProcessCmdKey(ByRef msg As System.Windows.Forms.Message, ByVal keyData As System.Windows.Forms.Keys) As Boolean
 
         Dim intKeyCode As Integer
-        Dim TextBoxname As String
+        Dim ControlTypeName As String
 
         intKeyCode = msg.WParam.ToInt32()
         Select Case intKeyCode
             Case System.Windows.Forms.Keys.Enter
 
-                TextBoxname = Me.ActiveControl.GetType().Name.Trim.ToString.ToUpper
-                Select Case TextBoxname
+                ControlTypeName = Me.ActiveControl.GetType().Name.Trim.ToString.ToUpper
+                Select Case ControlTypeName
                     Case "NumericUpDown".ToUpper
                         System.Windows.Forms.SendKeys.Send("{tab}")
                         Return True
@@ -50,7 +50,7 @@ Partial Public Class OEUpdtSRT
         End Select
     End Function
 
-    Private Sub OEUpdtSLS_Load(ByVal sender As Object, ByVal e As System.EventArgs) Handles MyBase.Load
+    Private Sub OEUpdtSRT_Load(ByVal sender As Object, ByVal e As System.EventArgs) Handles MyBase.Load
         Me.Text = sMenudesc & " @ " & sCompName & " (" & sUserId & ") "
         AlowAdd = Mid(sAccess, 1, 1) = "1"
         AlowEdt = Mid(sAccess, 2, 1) = "1"
@@ -125,7 +125,7 @@ Partial Public Class OEUpdtSRT
         Dim Dtb As DataTable
         Dim Dtb1 As DataTable
         Dim Dtb2 As DataTable
-        Dim Protcode As Double
+        Dim Projcode As Double
 
         If AddMode = VariantType.Empty Or (AddMode = VariantType.Null And CurRec = VariantType.Empty) Then
             isCancel.Visible = False
@@ -165,15 +165,15 @@ Partial Public Class OEUpdtSRT
                     cartamnt.Text = IIf(IsDBNull(Dtb2.Rows(0)("cartamnt")), 0, Dtb2.Rows(0)("cartamnt"))
                     refno.Text = IIf(IsDBNull(Dtb2.Rows(0)("refno")), "", Dtb2.Rows(0)("refno"))
                     remarks.Text = IIf(IsDBNull(Dtb2.Rows(0)("remarks")), "", Dtb2.Rows(0)("remarks"))
-                    Protcode = 0
+                    Projcode = 0
                     If IsDBNull(Dtb2.Rows(0)("projcode")) Then
                     Else
                         If Val(Dtb2.Rows(0)("projcode")) <> 0 Then
-                            Protcode = Val(Dtb2.Rows(0)("projcode"))
+                            Projcode = Val(Dtb2.Rows(0)("projcode"))
                         End If
                     End If
-                    If Protcode <> 0 Then
-                        projdesc.Text = getitem(dsnCompType, dsnCompStr, "select projdesc from glprojects where projcode=" & Protcode & "")
+                    If Projcode <> 0 Then
+                        projdesc.Text = getitem(dsnCompType, dsnCompStr, "select projdesc from glprojects where projcode=" & Projcode)
                     End If
                 End If
             End If

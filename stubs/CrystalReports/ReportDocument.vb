@@ -14,8 +14,8 @@ Namespace CrystalDecisions.CrystalReports.Engine
             Me.FileName = filename
         End Sub
 
-        Public Sub SetDataSource(ByVal dataSet As DataTable)
-            Data = dataSet
+        Public Sub SetDataSource(ByVal dataTable As DataTable)
+            Data = dataTable
         End Sub
 
         Public Sub PrintToPrinter(ByVal nCopies As Integer, ByVal collated As Boolean, ByVal startPageN As Integer, ByVal endPageN As Integer)
