@@ -77,13 +77,12 @@ Partial Public Class OEUpdtSRT
     Private Sub Find_Now()
         Dim cellStyle As DataGridViewCellStyle
         ' The header style object belongs to the grid, so changes made through this variable apply
-        ' directly. Clearing the variable afterwards only drops the local reference.
+        ' directly.
         cellStyle = FindGrid.ColumnHeadersDefaultCellStyle
         cellStyle.BackColor = Color.Navy
         cellStyle.ForeColor = Color.White
         cellStyle.Font = New Font(FindGrid.Font, FontStyle.Bold)
         cellStyle.Alignment = DataGridViewContentAlignment.MiddleCenter
-        cellStyle = Nothing
 
         With FindGrid
             .ReadOnly = True
@@ -128,7 +127,6 @@ Partial Public Class OEUpdtSRT
             mFindQuery &= "and a.vochno like '%" & Replace(Trim(findvochno.Text), "'", "''") & "%' "
         End If
         mFindQuery &= "order by a.vochdate,a.vochno "
-        dtFindHelpData = New DataTable("FindHelpData")
         dtFindHelpData = DBFunctions.getdata(DBFunctions.dsnCompType, DBFunctions.dsnCompStr, mFindQuery)
         ' The grid binds to the table's default view, replacing any earlier result.
         FindGrid.DataSource = dtFindHelpData.DefaultView
@@ -198,7 +196,7 @@ Partial Public Class OEUpdtSRT
         With DataGridView1
             ' The first cell is the row number, one more than the current row count. For example,
             ' with 3 rows the new row gets 4.
-            .Rows.Add(New Object() {Val(DataGridView1.Rows.Count.ToString) + 1})
+            .Rows.Add(New Object() {.Rows.Count + 1})
             ' Cells(1) is the Material Center column, which defaults to 1 for a new line.
             .Rows(.Rows.Count - 1).Cells(1).Value = 1
         End With

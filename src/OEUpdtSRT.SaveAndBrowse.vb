@@ -2,24 +2,23 @@ Partial Public Class OEUpdtSRT
     Inherits System.Windows.Forms.Form
 
     Private Sub cmdsav_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cmdSav.Click
-        Dim mtmpvochno As String, mrunnum As Double
-        Dim i, mUpdtFlds As Integer
-        Dim q1, q2, q3, q4 As VariantType
+        Dim mtmpvochno As String
+        Dim i As Integer
 
         Call RefrTotal()
 
         '** Checking for Errors
         misErrors = VariantType.Empty
         If misErrors <= 0 And IsDBNull(vochdate.Value) Then
-            q4 = MsgBox("Date not properly entered!", MsgBoxStyle.OkOnly, "WARNING")
+            MsgBox("Date not properly entered!", MsgBoxStyle.OkOnly, "WARNING")
             misErrors = misErrors + 1
         End If
         If misErrors <= 0 And DataGridView1.Rows.Count <= 0 Then
-            q1 = MsgBox("No Child Transactions exist, save will not process further", MsgBoxStyle.OkOnly, "WARNING")
+            MsgBox("No Child Transactions exist, save will not process further", MsgBoxStyle.OkOnly, "WARNING")
             misErrors = misErrors + 1
         End If
         If misErrors <= 0 And Len(Trim(corrcode.Text)) <= 0 Then
-            q1 = MsgBox("Invalid Party Code, Document cannot be Saved!", MsgBoxStyle.OkOnly, "WARNING")
+            MsgBox("Invalid Party Code, Document cannot be Saved!", MsgBoxStyle.OkOnly, "WARNING")
             misErrors = misErrors + 1
         End If
         If misErrors > 0 Then
@@ -74,13 +73,13 @@ Partial Public Class OEUpdtSRT
 
         If Len(Trim(mErrMessage)) <= 0 Then
             mQuery = "Update glmast Set "
-            mQuery &= "vochdate='" & Format(vochdate.Value, sDtFmtSave).ToString & "',"
+            mQuery &= "vochdate='" & Format(vochdate.Value, sDtFmtSave) & "',"
             mQuery &= "corrcode='" & SqlText(corrcode.Text) & "',"
             mQuery &= "cartcode='" & SqlText(Trim(cartcode.Text)) & "',"
             mQuery &= "cartamnt=" & Val(cartamnt.Text) & ","
             mQuery &= "remarks='" & Replace(remarks.Text, "'", "") & "',"
             mQuery &= "refno='" & Replace(refno.Text, "'", "") & "',"
-            mQuery &= "refdate='" & Format(vochdate.Value, sDtFmtSave).ToString & "',"
+            mQuery &= "refdate='" & Format(vochdate.Value, sDtFmtSave) & "',"
             mQuery &= "projcode=" & Val(projdesc.SelectedValue) & ","
             mQuery &= "iscancel=0,cancuser='',cancdate=null,"
             mQuery &= "updtuser='" & SqlText(sUserId) & "',"
@@ -99,7 +98,6 @@ Partial Public Class OEUpdtSRT
         End If
 
         '** Saving Detail Code Here
-        mrunnum = 0
         If Len(Trim(mErrMessage)) <= 0 Then
             mtranno = 0
             For i = 0 To DataGridView1.Rows.Count - 1
@@ -113,15 +111,15 @@ Partial Public Class OEUpdtSRT
                     Else
                         mQuery = "Insert Into ictran(brancode,vochtype,vochno,vochdate,tranno,iscancel) "
                         mQuery &= "Values(" & sBranCode & ",'" & SqlText(vochtype.Text) & "','" & SqlText(vochno.Text) & "',"
-                        mQuery &= "'" & Format(vochdate.Value, sDtFmtSave).ToString & "',"
+                        mQuery &= "'" & Format(vochdate.Value, sDtFmtSave) & "',"
                         mQuery &= mtranno & ","
-                        mQuery &= "0" & ")"
+                        mQuery &= "0)"
                         mErrMessage = exec_sql(dsnCompType, dsnCompStr, mQuery)
                         If Len(Trim(mErrMessage)) > 0 Then Exit For
                     End If
                     '** Update Detail File Here
                     mQuery = "update ictran set "
-                    mQuery &= "vochdate='" & Format(vochdate.Value, sDtFmtSave).ToString & "',"
+                    mQuery &= "vochdate='" & Format(vochdate.Value, sDtFmtSave) & "',"
                     mQuery &= "locacode=" & Val(DataGridView1.Rows(i).Cells(1).Value) & ","
                     mQuery &= "itemcode='" & SqlText(DataGridView1.Rows(i).Cells(3).Value) & "',"
                     mQuery &= "qty=" & Val(DataGridView1.Rows(i).Cells(7).Value) & ","
@@ -139,18 +137,18 @@ Partial Public Class OEUpdtSRT
                     mQuery &= "commpct=0,"
                     mQuery &= "commamnt=0,"
 
-                    mQuery &= "vochtypeno=" & CStr(22) & ","
+                    mQuery &= "vochtypeno=22,"
                     mQuery &= "drcrtype='D',"
-                    mQuery &= "drcrsign=" & 1 & ","
+                    mQuery &= "drcrsign=1,"
                     mQuery &= "drqty=" & Val(DataGridView1.Rows(i).Cells(7).Value) & ","
-                    mQuery &= "crqty=" & 0 & ","
+                    mQuery &= "crqty=0,"
                     mQuery &= "dramount=" & Val(DataGridView1.Rows(i).Cells(14).Value) & ","
-                    mQuery &= "cramount=" & 0 & ","
-                    mQuery &= "stcktran=" & 1 & ","
+                    mQuery &= "cramount=0,"
+                    mQuery &= "stcktran=1,"
                     mQuery &= "calccost=1,"
-                    mQuery &= "costqty=" & Val(DataGridView1.Rows(i).Cells(7).Value) * 1 & ","
+                    mQuery &= "costqty=" & Val(DataGridView1.Rows(i).Cells(7).Value) & ","
                     mQuery &= "costrate=" & Math.Round(calcDiv(Val(DataGridView1.Rows(i).Cells(14).Value), Val(DataGridView1.Rows(i).Cells(7).Value)), 4) & ","
-                    mQuery &= "costamnt=" & Val(DataGridView1.Rows(i).Cells(14).Value) * 1 & ","
+                    mQuery &= "costamnt=" & Val(DataGridView1.Rows(i).Cells(14).Value) & ","
                     mQuery &= "iscancel=0 "
                     mQuery &= "where brancode=" & sBranCode & " and vochtype='" & SqlText(Trim(vochtype.Text)) & "' "
                     mQuery &= "and vochno='" & SqlText(Trim(vochno.Text)) & "' "
@@ -194,11 +192,11 @@ Partial Public Class OEUpdtSRT
             mQuery = "Insert Into gltran(brancode,vochtype,vochno,vochdate,tranno,"
             mQuery &= "acctcode,refno,remarks,amount,drcrtype,drcrsign,dramount,cramount,projcode,iscancel) "
             mQuery &= "Values(" & sBranCode & ",'" & SqlText(vochtype.Text) & "','" & SqlText(vochno.Text) & "',"
-            mQuery &= "'" & Format(vochdate.Value, sDtFmtSave).ToString & "',"
+            mQuery &= "'" & Format(vochdate.Value, sDtFmtSave) & "',"
             mQuery &= mtranno & ","
             mQuery &= "'" & SqlText(Trim(corrcode.Text)) & "',"
             mQuery &= "'" & SqlText(vochtype.Text & vochno.Text) & "','" & SqlText(mnarration) & "',"
-            mQuery &= 0 & ","
+            mQuery &= "0,"
             mQuery &= "'C',-1,0,0,0,"
             mQuery &= "0)"
             mErrMessage = exec_sql(dsnCompType, dsnCompStr, mQuery)
@@ -266,7 +264,6 @@ Partial Public Class OEUpdtSRT
     Private Sub cmdFind_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cmdFind.Click
         Dim mvochno As String
         TabControl1.SelectedTab = TabPage1
-        mvochno = ""
         mvochno = HelpShow("vochno", Me.Name, vochtype.Text, "vochno", "")
         If Len(Trim(mvochno)) <> 0 Then
             vochno.Text = mvochno

@@ -17,7 +17,7 @@ Partial Public Class OEUpdtSRT
         Select Case intKeyCode
             Case System.Windows.Forms.Keys.Enter
 
-                ControlTypeName = Me.ActiveControl.GetType().Name.Trim.ToString.ToUpper
+                ControlTypeName = Me.ActiveControl.GetType().Name.ToUpper
                 Select Case ControlTypeName
                     Case "NumericUpDown".ToUpper
                         System.Windows.Forms.SendKeys.Send("{tab}")
@@ -62,7 +62,7 @@ Partial Public Class OEUpdtSRT
         sVochType = sFormpara
         sVochDesc = sMenudesc
         vochtype.Text = sVochType
-        mCurrDate = Format(Date.Now, sDtFormatMMM).ToString
+        mCurrDate = Format(Date.Now, sDtFormatMMM)
         Me.KeyPreview = True
         detail_summary.Text = "SUMMARY"
         bindprojects()
@@ -159,7 +159,7 @@ Partial Public Class OEUpdtSRT
                 If Dtb2.Rows.Count >= 1 Then
                     isCancel.Visible = If(IsDBNull(Dtb2.Rows(0)("iscancel")), False, IIf(Dtb2.Rows(0)("iscancel") <= 0, False, True))
                     vochno.Text = IIf(IsDBNull(Dtb2.Rows(0)("vochno")), "", Dtb2.Rows(0)("vochno"))
-                    vochdate.Value = Format(Dtb2.Rows(0)("vochdate"), sDtFormatMMM).ToString
+                    vochdate.Value = Format(Dtb2.Rows(0)("vochdate"), sDtFormatMMM)
                     corrcode.Text = IIf(IsDBNull(Dtb2.Rows(0)("corrcode")), "", Dtb2.Rows(0)("corrcode"))
                     cartcode.Text = IIf(IsDBNull(Dtb2.Rows(0)("cartcode")), "", Dtb2.Rows(0)("cartcode"))
                     cartamnt.Text = IIf(IsDBNull(Dtb2.Rows(0)("cartamnt")), 0, Dtb2.Rows(0)("cartamnt"))
@@ -282,12 +282,9 @@ Partial Public Class OEUpdtSRT
     End Sub
 
     Private Sub cmdDel_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cmdDel.Click
-        Dim X
-
         TabControl1.SelectedTab = TabPage1
         If AddMode = VariantType.Empty Then
-            X = MsgBox("Are You Sure, Cancel this document ?", MsgBoxStyle.YesNo, "Question")
-            If X = vbYes Then
+            If MsgBox("Are You Sure, Cancel this document ?", MsgBoxStyle.YesNo, "Question") = vbYes Then
                 misErrors = VariantType.Empty
                 mErrMessage = ""
                 BeginTrans(dsnCompType, dsnCompStr)
