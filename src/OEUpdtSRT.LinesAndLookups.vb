@@ -153,9 +153,9 @@ Partial Public Class OEUpdtSRT
                 ' vochno is set before the tab switch and InitReco, so whatever loads next sees
                 ' the chosen voucher number.
                 vochno.Text = value
-                ' Nothing sets the enum to 0, so every handler guarded by AddMode >= 1 stops
-                ' responding and the loaded voucher is shown in view mode.
-                AddMode = Nothing
+                ' Every handler guarded by AddMode >= 1 stops responding and the loaded voucher
+                ' is shown in view mode.
+                AddMode = VariantType.Empty
                 TabControl1.SelectedTab = TabPage1
                 InitReco()
             End If

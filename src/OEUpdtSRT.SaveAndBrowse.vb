@@ -267,7 +267,7 @@ Partial Public Class OEUpdtSRT
         mvochno = HelpShow("vochno", Me.Name, vochtype.Text, "vochno", "")
         If Len(Trim(mvochno)) <> 0 Then
             vochno.Text = mvochno
-            AddMode = 0
+            AddMode = VariantType.Empty
             Call InitReco()
         End If
     End Sub
@@ -284,7 +284,7 @@ Partial Public Class OEUpdtSRT
         mvochno = IIf(IsDBNull(dp.Rows(0).Item("vochno")), "", dp.Rows(0).Item("vochno"))
         If Len(Trim(mvochno)) <> 0 Then
             vochno.Text = mvochno
-            AddMode = 0
+            AddMode = VariantType.Empty
             Call InitReco()
         End If
     End Sub
@@ -301,7 +301,7 @@ Partial Public Class OEUpdtSRT
         mvochno = IIf(IsDBNull(dp.Rows(0).Item("vochno")), "", dp.Rows(0).Item("vochno"))
         If Len(Trim(mvochno)) <> 0 Then
             vochno.Text = mvochno
-            AddMode = 0
+            AddMode = VariantType.Empty
             Call InitReco()
         End If
     End Sub
